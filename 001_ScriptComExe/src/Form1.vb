@@ -1,0 +1,16 @@
+''' <summary>
+''' Main never creates or shows this form, so nothing here runs.
+''' </summary>
+Public Class Form1
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+End Class
