@@ -17,6 +17,7 @@ Module modForDLL
     End Structure
 
 
+    Private Declare Function SendMessageAny Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As String) As Integer
     Private Declare Function GetTempFileName Lib "kernel32" Alias "GetTempFileNameA" (ByVal lpszPath As String, ByVal lpPrefixString As String, ByVal wUnique As Integer, ByVal lpTempFileName As String) As Integer
     Public Declare Function vmsDynLoadDll Lib "vmsDynLoad.dll" (ByRef lps As dllRealArg, ByRef intArgs As Short, ByRef dblArgs As Double, ByRef lngArgs As Integer, ByVal strArg1 As String, ByVal strArg2 As String, ByVal statusFileName As String, ByVal resultFileName As String, ByVal stopFileName As String, ByVal pubArea As String, ByVal printlntoHm As Integer, ByVal memorySize As Integer) As Integer
 
