@@ -17,8 +17,24 @@ Module Program
                 o.load_epoch_max_from_str("20")
                 o.load_scaling_flag_from_str("False")
                 o.show()
+            Case "script"
+                ' 002: a host script's part: a slot with two sheets, closed with the mode given
+                ' (showDialog, show or run), or a script dialog (scriptGUI).
+                Dim server As New ScriptCom.ScriptCom.ScriptComServer
+                Dim launch = Function(op As String, objName As String, idx As Integer, p0 As String, p1 As String, p2 As String) _
+                    server.launch(op, objName, idx, p0, p1, p2, "", "", "", "", "", "", "")
+                If args(1) = "scriptGUI" Then
+                    Console.WriteLine("answer=" & launch("scriptGUI", "Stubs.ScriptDialog", 0, "スクリプト", "", ""))
+                Else
+                    Dim slot As Integer = launch("LoadViewer", "ビューア", 0, "", "", "")
+                    launch("AddSheetToViewer", "Stubs.SheetViewer", slot, "sheet1", "", "")
+                    launch("AddSheetToViewer", "Stubs.SheetViewer", slot, "sheet2", "", "")
+                    Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "viewer.xml")
+                    Console.WriteLine("slot " & slot & " saved to " & file)
+                    launch("AddSheetToViewer", args(1), slot, "", file, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ScriptComExe.exe"))
+                End If
             Case Else
-                Console.WriteLine("usage: Examples.exe inputform|optiondata")
+                Console.WriteLine("usage: Examples.exe inputform|optiondata|script showDialog|show|run|scriptGUI")
         End Select
     End Sub
 End Module

@@ -5,10 +5,10 @@ Module Module1
         Dim S As String
         S = Command()
         ' Each end is checked separately, so both "x" and "x become x.
-        If Left$(S, 1) = Chr$(34) Then
+        If Left$(S, 1) = Chr(34) Then
             S = Mid$(S, 2)
         End If
-        If Right$(S, 1) = Chr$(34) Then
+        If Right$(S, 1) = Chr(34) Then
             S = Left$(S, Len(S) - 1)
         End If
         Dim a As Integer
