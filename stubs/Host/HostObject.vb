@@ -1,0 +1,94 @@
+' Plain stand-in for the data-mining host program (not rebuilt): the host object that it hands
+' its plug-ins, with the members they call. Each call is printed, with its arguments and answer.
+Imports System.IO
+
+Public Class HostObject
+    Public systemRoot As String
+    Public systemUserRoot As String
+    Public systemCmd As String
+    Public systemIcon As String
+    Public systemTemp As String
+    Public systemDummyData As String
+    Public memory_size As Integer = 256
+    Public vmsfmt As String = "%g"
+    Public m_ifoFile As String = ""
+    Public myCaptionName As String = "plug-in"
+
+    ''' <summary>The input table files.</summary>
+    Public ReadOnly InputFiles As String()
+    ''' <summary>The icon's info store, key to value.</summary>
+    Public ReadOnly Info As New Dictionary(Of String, String)
+    ''' <summary>Every call the plug-in made, as printed.</summary>
+    Public ReadOnly Calls As New List(Of String)
+
+    ''' <summary>
+    ''' The system folders in a fresh work folder; systemCmd holds the data viewer stand-in.
+    ''' </summary>
+    Public Sub New(ByVal inputFiles As String())
+        Me.InputFiles = inputFiles
+        systemRoot = Path.Combine(Path.GetTempPath(), "host_" & Guid.NewGuid().ToString("N"))
+        systemUserRoot = Path.Combine(systemRoot, "user")
+        systemCmd = Path.Combine(systemRoot, "cmd")
+        systemIcon = Path.Combine(systemRoot, "icon")
+        systemTemp = Path.Combine(systemRoot, "temp")
+        systemDummyData = Path.Combine(systemRoot, "dummydata")
+        For Each folder As String In {systemUserRoot, systemIcon, systemTemp, systemDummyData, Path.Combine(systemCmd, "dataViewer")}
+            Directory.CreateDirectory(folder)
+        Next
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "vs2.exe"), Path.Combine(systemCmd, "dataViewer", "vs2.exe"))
+    End Sub
+
+    Private Shared Function show(ByVal value As Object) As String
+        If TypeOf value Is Array Then
+            Return "{" & String.Join(", ", CType(value, Array).Cast(Of Object).Select(Function(v) show(v))) & "}"
+        End If
+        Return If(value Is Nothing, "Nothing", value.ToString)
+    End Function
+
+    Protected Function Log(ByVal answer As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Dim line As String = name & "(" & String.Join(", ", args.Select(Function(a) show(a))) & ") -> " & show(answer)
+        Calls.Add(line)
+        Console.WriteLine(line)
+        Return answer
+    End Function
+
+    Public Sub setIOInfo(ByVal nInput As Integer, ByVal inputName() As String, ByVal inputChangeable As Boolean, ByVal nOutput As Integer, ByVal outputName() As String, ByVal outputChangeable As Boolean, ByVal iconImageName As String, ByVal helpContext As String)
+        Log(Nothing, "setIOInfo", nInput, inputName, inputChangeable, nOutput, outputName, outputChangeable, iconImageName, helpContext)
+    End Sub
+
+    Public Function getInputVdtFile(ByVal i As Integer) As String
+        Return Log(If(i < InputFiles.Length, InputFiles(i), ""), "getInputVdtFile", i)
+    End Function
+
+    Public Function readInfoMsg(ByVal key As String, ByRef value As String) As Boolean
+        Dim found As Boolean = Info.TryGetValue(key, value)
+        Return Log(found, "readInfoMsg", key, value)
+    End Function
+
+    Public Sub writeInfoMsg(ByVal key As String, ByVal value As String)
+        Info(key) = value
+        Log(Nothing, "writeInfoMsg", key, value)
+    End Sub
+
+    ''' <summary>
+    ''' Closes the info with its closing key=value lines, then prints the store.
+    ''' </summary>
+    Public Sub writeInfoMsgClose(ByVal idx As Integer, ByVal lines() As String)
+        For Each line As String In lines.Where(Function(l) l IsNot Nothing AndAlso l.Contains("="))
+            Info(line.Substring(0, line.IndexOf("="))) = line.Substring(line.IndexOf("=") + 1)
+        Next
+        Log(Nothing, "writeInfoMsgClose", idx, lines)
+        Console.WriteLine("info: " & String.Join("; ", Info.Select(Function(kv) kv.Key & "=" & kv.Value)))
+    End Sub
+
+    ''' <summary>
+    ''' The script engine is not rebuilt: the script is printed, and one that isn't empty passes.
+    ''' </summary>
+    Public Overridable Function runScript(ByVal script As String) As Boolean
+        Return Log(Not String.IsNullOrEmpty(script), "runScript", script)
+    End Function
+
+    Public Sub printMsgToVMS(ByVal msg As String)
+        Log(Nothing, "printMsgToVMS", msg)
+    End Sub
+End Class
