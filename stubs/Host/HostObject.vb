@@ -60,6 +60,29 @@ Public Class HostObject
         Return Log(If(i < InputFiles.Length, InputFiles(i), ""), "getInputVdtFile", i)
     End Function
 
+    Public Function getMyIconKey() As Short
+        Return Log(1S, "getMyIconKey")
+    End Function
+
+    Public Function getMyRealInputTableNum(ByVal iconKey As Short) As Integer
+        Return Log(InputFiles.Length, "getMyRealInputTableNum", iconKey)
+    End Function
+
+    ''' <summary>
+    ''' The name of input table i (from 1): its file's name without the extension.
+    ''' </summary>
+    Public Function getMyInputTableName(ByVal iconKey As Short, ByVal i As Integer) As String
+        Return Log(Path.GetFileNameWithoutExtension(InputFiles(i - 1)), "getMyInputTableName", iconKey, i)
+    End Function
+
+    Public Sub doAddonChangeInput(ByVal iconKey As Short, ByVal n As Short, ByVal names() As String)
+        Log(Nothing, "doAddonChangeInput", iconKey, n, names)
+    End Sub
+
+    Public Sub doAddonChangeOutput(ByVal iconKey As Short, ByVal n As Short, ByVal names() As String)
+        Log(Nothing, "doAddonChangeOutput", iconKey, n, names)
+    End Sub
+
     Public Function readInfoMsg(ByVal key As String, ByRef value As String) As Boolean
         Dim found As Boolean = Info.TryGetValue(key, value)
         Return Log(found, "readInfoMsg", key, value)

@@ -1,9 +1,12 @@
-' Plain stand-in for the host program: `Host.exe <entry class> show|run [input table file ...]`
-' runs one plug-in as the host does and prints what it does.
+' Plain stand-in for the host program: `Host.exe <entry class> show|run [key=value ...] [input table file ...]`
+' runs one plug-in as the host does and prints what it does; key=value are the icon's info.
 Module Program
     <STAThread()>
     Sub Main(ByVal args() As String)
-        Dim host As New HostObject(args.Skip(2).ToArray())
+        Dim host As New HostObject(args.Skip(2).Where(Function(a) Not a.Contains("=")).ToArray())
+        For Each a As String In args.Skip(2).Where(Function(a2) a2.Contains("="))
+            host.Info(a.Substring(0, a.IndexOf("="))) = a.Substring(a.IndexOf("=") + 1)
+        Next
         Console.WriteLine("work folder: " & host.systemRoot)
         Dim plugin As Object = CreateObject(args(0))
         plugin.initSet(host)
