@@ -56,6 +56,46 @@ Public Class HostObject
         Log(Nothing, "setIOInfo", nInput, inputName, inputChangeable, nOutput, outputName, outputChangeable, iconImageName, helpContext)
     End Sub
 
+    Public Sub setIOInfo_v2(ByVal nInput As Integer, ByVal inputName() As String, ByVal inputChangeable As Boolean, ByVal nOutput As Integer, ByVal outputName() As String, ByVal outputChangeable As Boolean, ByVal iconImageName As String, ByVal helpContext As String, ByVal helpFile As String)
+        Log(Nothing, "setIOInfo_v2", nInput, inputName, inputChangeable, nOutput, outputName, outputChangeable, iconImageName, helpContext, helpFile)
+    End Sub
+
+    ''' <summary>
+    ''' Input table i's header (its file's first line, tab-separated) and each column's format:
+    ''' 0 where every value is a number, else 1.
+    ''' </summary>
+    Public Sub getInputHeader(ByVal i As Integer, ByRef header() As String, ByRef format() As Integer)
+        Dim rows = File.ReadAllLines(InputFiles(i)).Select(Function(l) l.Split(ControlChars.Tab)).ToArray()
+        header = rows(0)
+        format = Enumerable.Range(0, rows(0).Length).Select(Function(c) If(rows.Skip(1).All(Function(r) Double.TryParse(r(c), 0.0)), 0, 1)).ToArray()
+        Log(Nothing, "getInputHeader", i, header, format)
+    End Sub
+
+    ''' <summary>
+    ''' The key of the icon feeding input i: this host numbers its own icon 1, those feeding it
+    ''' from 2.
+    ''' </summary>
+    Public Function getInputIconKey(ByVal i As Integer) As Integer
+        Return Log(i + 2, "getInputIconKey", i)
+    End Function
+
+    ''' <summary>
+    ''' The info file of the icon feeding input i: its file with the extension .ifo.
+    ''' </summary>
+    Public Function getInputIfoFile(ByVal i As Integer) As String
+        Return Log(Path.ChangeExtension(InputFiles(i), ".ifo"), "getInputIfoFile", i)
+    End Function
+
+    ''' <summary>
+    ''' A key=value line of the info file of the icon feeding input i.
+    ''' </summary>
+    Public Function readInputInfoMsg(ByVal i As Integer, ByVal key As String, ByRef value As String) As Boolean
+        Dim ifoFile As String = Path.ChangeExtension(InputFiles(i), ".ifo")
+        Dim line As String = If(File.Exists(ifoFile), File.ReadAllLines(ifoFile).FirstOrDefault(Function(l) l.StartsWith(key & "=")), Nothing)
+        If line IsNot Nothing Then value = line.Substring(key.Length + 1)
+        Return Log(line IsNot Nothing, "readInputInfoMsg", i, key, value)
+    End Function
+
     Public Function getInputVdtFile(ByVal i As Integer) As String
         Return Log(If(i < InputFiles.Length, InputFiles(i), ""), "getInputVdtFile", i)
     End Function
