@@ -33,8 +33,11 @@ Module Program
                     Console.WriteLine("slot " & slot & " saved to " & file)
                     launch("AddSheetToViewer", args(1), slot, "", file, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ScriptComExe.exe"))
                 End If
+            Case "datapartitioning"
+                ' 004: the row-selection dialog with its grid, buttons and pop-up menu.
+                Call New prjDataPartitioning.frmMain().ShowDialog()
             Case Else
-                Console.WriteLine("usage: Examples.exe inputform|optiondata|script showDialog|show|run|scriptGUI")
+                Console.WriteLine("usage: Examples.exe inputform|optiondata|datapartitioning|script showDialog|show|run|scriptGUI")
         End Select
     End Sub
 End Module

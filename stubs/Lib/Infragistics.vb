@@ -20,6 +20,23 @@ Namespace Infragistics.Win
         ForwardDiagonal
     End Enum
 
+    Public Enum HAlign
+        [Default]
+        Left
+        Center
+        Right
+    End Enum
+
+    Public Enum Alpha
+        [Default]
+        Opaque
+        Transparent
+    End Enum
+
+    ''' <summary>A list of values that a cell offers; frmMain only declares them.</summary>
+    Public Class ValueList
+    End Class
+
     Public Class FontData
         Public Bold As DefaultableBoolean
 
@@ -39,6 +56,9 @@ Namespace Infragistics.Win
         Public ForeColor As Color
         Public BackGradientAlignment As GradientAlignment
         Public BackGradientStyle As GradientStyle
+        Public BorderColor As Color
+        Public TextHAlign As HAlign
+        Public ThemedElementAlpha As Alpha
         Public ReadOnly FontData As New FontData
     End Class
 End Namespace
@@ -163,6 +183,162 @@ Namespace Infragistics.Win.UltraWinTabControl
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+End Namespace
+
+Namespace Infragistics.Win.UltraWinDataSource
+    Public Class UltraDataColumn
+        Public Key As String
+        Public DataType As Type = GetType(String)
+
+        Public Sub New(ByVal key As String)
+            Me.Key = key
+        End Sub
+    End Class
+
+    Public Class UltraDataBand
+        Public Key As String
+        Public ReadOnly Columns As New ArrayList
+        Public ReadOnly ChildBands As New ArrayList
+
+        Public Sub New(ByVal key As String)
+            Me.Key = key
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' The bands of a data source: each with its columns and child bands.
+    ''' </summary>
+    Public Class UltraDataSource
+        Inherits Component
+        Implements ISupportInitialize
+
+        Public ReadOnly Band As New UltraDataBand("Band 0")
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+End Namespace
+
+Namespace Infragistics.Win.UltraWinGrid
+    Public Enum Activation
+        AllowEdit
+        NoEdit
+    End Enum
+
+    ''' <summary>A cell of the grid; frmMain only declares them.</summary>
+    Public Class UltraGridCell
+    End Class
+
+    Public Class ColumnHeader
+        Public Caption As String
+        Public VisiblePosition As Integer
+    End Class
+
+    Public Class RowLayoutColumnInfo
+        Public PreferredCellSize As Size
+        Public OriginX As Integer
+        Public OriginY As Integer
+        Public SpanX As Integer
+        Public SpanY As Integer
+    End Class
+
+    Public Class UltraGridColumn
+        Public Key As String
+        Public ReadOnly Header As New ColumnHeader
+        Public Width As Integer
+        Public Hidden As Boolean
+        Public CellActivation As Activation
+        Public CellAppearance As Appearance
+        Public ReadOnly RowLayoutColumnInfo As New RowLayoutColumnInfo
+
+        Public Sub New(ByVal key As String)
+            Me.Key = key
+        End Sub
+    End Class
+
+    Public Class UltraGridBand
+        Public Key As String
+        Public ParentIndex As Integer
+        Public ReadOnly Columns As New ArrayList
+        Public UseRowLayout As Boolean
+
+        Public Sub New(ByVal key As String, ByVal parentIndex As Integer)
+            Me.Key = key
+            Me.ParentIndex = parentIndex
+        End Sub
+    End Class
+
+    Public Class UltraGridOverride
+        Public ActiveCellAppearance As Appearance
+        Public EditCellAppearance As Appearance
+        Public HeaderAppearance As Appearance
+        Public RowSelectorAppearance As Appearance
+    End Class
+
+    Public Class UltraGridLayout
+        Public Appearance As Appearance
+        Public ReadOnly Override As New UltraGridOverride
+        ''' <summary>The bands' layout: columns' captions, widths and visibility, by band key.</summary>
+        Public ReadOnly BandsSerializer As New ArrayList
+    End Class
+
+    ''' <summary>
+    ''' Shows the bound data source's bands in a Windows Forms DataGrid: one table per band, each
+    ''' child band related to its parent, with the captions, widths and visibility that the
+    ''' layout gives its columns.
+    ''' </summary>
+    Public Class UltraGrid
+        Inherits UserControl
+        Implements ISupportInitialize
+
+        Private ReadOnly m_view As New DataGrid
+        Public DataSource As Object
+        Public ReadOnly DisplayLayout As New UltraGridLayout
+
+        Public Sub New()
+            m_view.Dock = DockStyle.Fill
+            Controls.Add(m_view)
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+            Dim source As UltraWinDataSource.UltraDataSource = TryCast(DataSource, UltraWinDataSource.UltraDataSource)
+            If source Is Nothing Then Return
+            Dim data As New DataSet
+            addBand(source.Band, data, Nothing)
+            m_view.SetDataBinding(data, source.Band.Key)
+        End Sub
+
+        Private Sub addBand(ByVal band As UltraWinDataSource.UltraDataBand, ByVal data As DataSet, ByVal parent As DataTable)
+            Dim table As DataTable = data.Tables.Add(band.Key)
+            table.Columns.Add("#row", GetType(Integer)).AutoIncrement = True
+            Dim layout As UltraGridBand = DisplayLayout.BandsSerializer.Cast(Of UltraGridBand).FirstOrDefault(Function(b) b.Key = band.Key)
+            Dim style As New DataGridTableStyle With {.MappingName = band.Key}
+            For Each column As UltraWinDataSource.UltraDataColumn In band.Columns
+                table.Columns.Add(column.Key, column.DataType)
+                Dim shown As UltraGridColumn = Nothing
+                If layout IsNot Nothing Then shown = layout.Columns.Cast(Of UltraGridColumn).FirstOrDefault(Function(c) c.Key = column.Key)
+                If shown Is Nothing Then shown = New UltraGridColumn(column.Key)
+                If Not shown.Hidden Then
+                    style.GridColumnStyles.Add(New DataGridTextBoxColumn With {.MappingName = column.Key,
+                        .HeaderText = If(shown.Header.Caption, column.Key), .Width = If(shown.Width > 0, shown.Width, 80)})
+                End If
+            Next
+            m_view.TableStyles.Add(style)
+            If parent IsNot Nothing Then
+                table.Columns.Add("#parent", GetType(Integer))
+                data.Relations.Add(band.Key, parent.Columns("#row"), table.Columns("#parent"))
+            End If
+            For Each child As UltraWinDataSource.UltraDataBand In band.ChildBands
+                addBand(child, data, table)
+            Next
         End Sub
     End Class
 End Namespace
