@@ -36,8 +36,28 @@ Module Program
             Case "datapartitioning"
                 ' 004: the row-selection dialog with its grid, buttons and pop-up menu.
                 Call New prjDataPartitioning.frmMain().ShowDialog()
+            Case "charttitle"
+                ' 006: a chart title with a two-line caption, redrawn horizontal, then vertical.
+                Dim title As New SeltaRo.ResultView.ChartTitle
+                Dim label As New Nevron.Chart.NLabel
+                title.caption = "売上\n2024"
+                title.nevronLabel = label
+                title.Redraw()
+                printLabel("horizontal", label)
+                title.isHorizontal = False
+                title.caption = title.caption
+                title.Redraw()
+                printLabel("vertical", label)
+                Dim f As New Form With {.Text = "ColorPropertyPage", .ClientSize = New Size(504, 352)}
+                f.Controls.Add(New SeltaRo.ResultView.ColorPropertyPage)
+                f.ShowDialog()
             Case Else
-                Console.WriteLine("usage: Examples.exe inputform|optiondata|datapartitioning|script showDialog|show|run|scriptGUI")
+                Console.WriteLine("usage: Examples.exe inputform|optiondata|datapartitioning|charttitle|script showDialog|show|run|scriptGUI")
         End Select
+    End Sub
+
+    Private Sub printLabel(ByVal name As String, ByVal label As Nevron.Chart.NLabel)
+        Console.WriteLine(name & ": text=" & label.Text.Replace(vbNewLine, "|") & " margins=" & label.HorizontalMargin & "," & label.VerticalMargin &
+            " align=" & label.TextProps.HorzAlign.ToString & "," & label.TextProps.VertAlign.ToString & " orientation=" & label.TextProps.Orientation)
     End Sub
 End Module

@@ -27,7 +27,8 @@ Public Class FillEffecter
         m_fillEffect.ImageFiltersCollection.Clear()
         If et = EffectType.Metallic Then
             Dim filter As New NFilter
-            m_fillEffect.ImageFiltersCollection.Add(Nothing)
+            m_fillEffect.ImageFiltersCollection.Add(filter)
         End If
+        Return m_fillEffect
     End Function
 End Class
