@@ -93,7 +93,6 @@ Namespace Infragistics.Win.UltraWinTabControl
         Public Text As String
         Public TabPage As UltraTabPageControl
         Public ActiveAppearance As New Appearance
-        Friend WinPage As TabPage
     End Class
 
     Public Class UltraTabsCollection
@@ -126,10 +125,10 @@ Namespace Infragistics.Win.UltraWinTabControl
         Public Sub Add(ByVal tab As UltraTab)
             If tab.TabPage Is Nothing Then tab.TabPage = New UltraTabPageControl
             tab.TabPage.Dock = DockStyle.Fill
-            tab.WinPage = New TabPage(tab.Text)
-            tab.WinPage.Controls.Add(tab.TabPage)
+            Dim page As New TabPage(tab.Text)
+            page.Controls.Add(tab.TabPage)
             m_tabs.Add(tab)
-            m_owner.WinTabs.TabPages.Add(tab.WinPage)
+            m_owner.WinTabs.TabPages.Add(page)
         End Sub
 
         Public Sub AddRange(ByVal tabs() As UltraTab)
