@@ -78,7 +78,12 @@ Public Class IPCServer
             If result = WAIT_TIMEOUT Then
                 If m_servObj.AwayProcessID > 0 Then
                     If obj Is Nothing Then
-                        obj = Process.GetProcessById(m_servObj.AwayProcessID)
+                        ' A client that has already exited is not found, and the loop ends.
+                        Try
+                            obj = Process.GetProcessById(m_servObj.AwayProcessID)
+                        Catch ex As ArgumentException
+                            Exit Do
+                        End Try
                     End If
                 End If
                 If Not obj Is Nothing Then
@@ -94,6 +99,7 @@ Public Class IPCServer
                 Exit Do
             End If
         Loop
+        If obj IsNot Nothing Then obj.Dispose()
     End Sub
 
     Private disposedValue As Boolean = False        ' Redundante Aufrufe ermitteln

@@ -68,9 +68,9 @@ Public Class clsInfoReader
                     ElseIf regDelim.IsMatch(thisName) Then
                         'function, key, icon_name, memo, ##～ などの場合除外する
                     Else
-                        ParamNames.Add(thisName)
-                        ' Hashtable.Add throws ArgumentException when a name appears twice.
-                        ParamTable.Add(thisName, thisValue)
+                        ' A name given twice is listed once and keeps its last value.
+                        If Not ParamTable.ContainsKey(thisName) Then ParamNames.Add(thisName)
+                        ParamTable(thisName) = thisValue
                         'ログ出力
                         modCommon.printDebug("Name=" & thisName & ", Value=" & thisValue)
                     End If

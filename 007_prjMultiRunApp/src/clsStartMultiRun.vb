@@ -113,8 +113,8 @@ Public Class clsStartMultiRun
     End Function
 
     ''' <summary>
-    ''' On failure the error is only logged. nInput may already hold the new count while inputName
-    ''' does not.
+    ''' Returns True once every name is read. On failure the error is logged and False is returned;
+    ''' nInput may already hold the new count while inputName does not.
     ''' </summary>
     Private Function getRealInputInfo(ByRef nInput As Integer, ByRef inputName() As String) As Boolean
         Try
@@ -135,6 +135,7 @@ Public Class clsStartMultiRun
                         m_vmsObj.getMyInputTableName(iconIndex, i + 1), String)
 
             Next i
+            getRealInputInfo = True
 
         Catch ex As Exception
             printDebug(ex.ToString)
@@ -156,7 +157,7 @@ Public Class clsStartMultiRun
 
 
             '実際の入力テーブルの数と名前を得る
-            getRealInputInfo(g_nInput, g_inputName)
+            If Not getRealInputInfo(g_nInput, g_inputName) Then Return False
             'g_nInput, g_inputName() を出力にもコピーしておく
             '（出力テーブル数、名前ともに入力と同じ）
             'accessで出力テーブルを自動生成するために上書き。
@@ -179,6 +180,7 @@ Public Class clsStartMultiRun
 
         Catch ex As Exception
             printDebug(ex.ToString)
+            loadObject = False
         End Try
     End Function
 

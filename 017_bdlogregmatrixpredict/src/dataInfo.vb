@@ -23,7 +23,7 @@ Public Class dataInfo
 
         profile = ""
 
-        profile = "====== dataInfo ======"
+        profile = "====== dataInfo ======" & vbCrLf
         profile = profile & "vdtfile: " & m_dataVdtFile & vbCrLf
 
         For i = 0 To UBound(m_inputHeader)

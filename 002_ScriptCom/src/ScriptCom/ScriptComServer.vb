@@ -39,6 +39,8 @@ Namespace ScriptCom
             ' LoadViewer opens the next slot and does not return here, so its own work item is
             ' queued as that slot's first entry.
             If op = "LoadViewer" Then
+                ' Once every slot is taken, no viewer is opened.
+                If nObj >= MAX_OBJ_NUMBER Then Return -1
                 m_handler(nObj) = New clsRun
                 m_handler(nObj).m_isVisible = False
                 objIdx = nObj
@@ -61,8 +63,8 @@ Namespace ScriptCom
             w.Arg7 = par7
             w.Arg8 = par8
             w.Arg9 = par9
-            ' A slot never opened, or released after a run, yields -1.
-            If m_handler(objIdx) Is Nothing Then Return -1
+            ' A slot never opened, out of range, or released after a run, yields -1.
+            If handler(objIdx) Is Nothing Then Return -1
             ' A launched slot accepts no further work.
             If m_handler(objIdx).m_isVisible Then Return -1
             ' Queued before the checks below, so an AddSheetToViewer item is part of the saved
@@ -106,7 +108,7 @@ Namespace ScriptCom
             Next
         End Sub
         Private Function scriptGui(ByVal objName As String, ByVal par0 As String) As Short
-            ' A failing showScriptDialog leaves func at 0, which is then returned.
+            ' A failing showScriptDialog gives -1.
             On Error Resume Next
             Dim func As Integer
             Dim p As Object = CreateObject(objName)
@@ -116,6 +118,7 @@ Namespace ScriptCom
             End If
             Err.Clear()
             func = p.showScriptDialog(par0)
+            If Err.Number <> 0 Then func = -1
             p.disconnection()
             p = Nothing
             Return func
