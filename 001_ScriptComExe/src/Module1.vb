@@ -11,7 +11,6 @@ Module Module1
         If Right$(S, 1) = Chr(34) Then
             S = Left$(S, Len(S) - 1)
         End If
-        Dim a As Integer
         Dim d As New ScriptCom.clsRun
         d.launchReal(S)
     End Sub

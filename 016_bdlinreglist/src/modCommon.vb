@@ -14,8 +14,6 @@ Module modCommon
         Dim i As Integer
         Dim scalingFlagStr, tuningFlagStr As String
         Dim argCountStr As String
-        Dim skip_wspace_str As String
-        Dim quot_str As String
         fileNo = FreeFile()
         FileOpen(fileNo, scriptFile, OpenMode.Output)
         PrintLine(fileNo, "filename=" & Chr(34) & tablePath & Chr(34) & ";")
