@@ -273,18 +273,14 @@ Public Class clsStart
     ''' Runs with the viewer's GUI.
     ''' </summary>
     Function show() As Boolean
-        Dim ret As Boolean
-        ret = exec(True)
-        Return ret
+        Return exec(True)
     End Function
 
     ''' <summary>
     ''' Runs with "nogui" passed to the viewer.
     ''' </summary>
     Function run() As Boolean
-        Dim ret As Boolean
-        ret = exec(False)
-        Return ret
+        Return exec(False)
     End Function
 
     Function paramFormCancelIsPushed() As Boolean

@@ -41,8 +41,7 @@ Public Class ChartTitle
         If (Not IsNothing(_nevronLabel)) And _changed Then
             _changed = False
             ' From internal _caption with \n to normal string with newlines
-            Dim s As String = _caption.Replace("\n", vbNewLine)
-            _nevronLabel.Text = s
+            _nevronLabel.Text = _caption.Replace("\n", vbNewLine)
 
             _nevronLabel.TextProps.Backplane.Visible = False
 

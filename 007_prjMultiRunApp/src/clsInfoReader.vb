@@ -30,10 +30,8 @@ Public Class clsInfoReader
     ''' <remarks></remarks>
     Public Sub readIfoFile()
 
-        Dim f As String = m_ifoPath
         Dim thisName As String
         Dim thisValue As String
-        Dim buf As String
 
         ' Multiline makes ^ and $ per line, and $ stops before \n only, so values can keep a
         ' trailing CR. Greedy [ \S]+ runs names to the last "=" on the line. A lazy $$$start block
@@ -44,9 +42,9 @@ Public Class clsInfoReader
         Dim regDelim As Regex = New Regex("^(function|key|icon_name|memo|関数名|タイプ|入力テーブル名|出力テーブル名|max_memory|\w+_file\d*|input|##\S*)$")
 
         ' A missing file leaves all fields unset without an error.
-        If My.Computer.FileSystem.FileExists(f) Then
+        If My.Computer.FileSystem.FileExists(m_ifoPath) Then
             'ファイルを開く
-            Using sr As IO.StreamReader = New StreamReader(f, System.Text.Encoding.Default)
+            Using sr As IO.StreamReader = New StreamReader(m_ifoPath, System.Text.Encoding.Default)
                 Dim m As Match = reg.Match(sr.ReadToEnd())
 
                 'すべての$$$startと$$$end間の文字列を繰り返し取得する
@@ -56,8 +54,7 @@ Public Class clsInfoReader
                     If thisValue Is Nothing OrElse thisValue.Length = 0 Then
                         thisValue = m.Groups(3).Value
                     End If
-                    buf = thisValue
-                    thisValue = buf.Trim(" "c, ControlChars.Cr, ControlChars.Lf)
+                    thisValue = thisValue.Trim(" "c, ControlChars.Cr, ControlChars.Lf)
 
                     If thisName = "key" Then
                         Key = thisValue

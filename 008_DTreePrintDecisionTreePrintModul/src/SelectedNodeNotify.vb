@@ -10,8 +10,7 @@ Module SelectedNodeNotify
     End Sub
 
     Public Sub setSelectedNode(ByVal idnum As Integer)
-        Dim a As TreeNode = tree.TreeNodeList(idnum)
-        tree.MainRoot = a
+        tree.MainRoot = tree.TreeNodeList(idnum)
     End Sub
 
 End Module

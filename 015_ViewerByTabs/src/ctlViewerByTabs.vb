@@ -21,10 +21,7 @@ Public Class ctlViewerByTabs
     ''' </summary>
     Public Function loadObject(ByRef parent_obj As Object) As Boolean
         m_parent_obj = parent_obj
-
-        Dim ret As Boolean
-        ret = True
-        Return ret
+        Return True
 
     End Function
 

@@ -64,9 +64,7 @@ Public Class OptionData
     End Sub
 
     Public Sub load_epoch_max_from_str(ByVal s As String)
-        Dim n As Integer
-        n = Integer.Parse(s)
-        set_epoch_max(n)
+        set_epoch_max(Integer.Parse(s))
     End Sub
 
     Public Function get_epoch_max() As Integer
@@ -86,11 +84,9 @@ Public Class OptionData
     End Sub
 
     Public Sub load_scaling_flag_from_str(ByVal s As String)
-        Dim bSwitchInInt As Boolean
         ' Boolean.Parse accepts only "True" or "False", in any case. Text such as "1" throws and
         ' the flag keeps its value.
-        bSwitchInInt = Boolean.Parse(s)
-        scaling_flag = bSwitchInInt
+        scaling_flag = Boolean.Parse(s)
     End Sub
 
     Public Function get_scaling_flag() As Boolean
@@ -110,9 +106,7 @@ Public Class OptionData
     End Sub
 
     Public Sub load_tuning_flag_from_str(ByVal s As String)
-        Dim bSwitchInInt As Boolean
-        bSwitchInInt = Boolean.Parse(s)
-        tuning_flag = bSwitchInInt
+        tuning_flag = Boolean.Parse(s)
     End Sub
 
     Public Function get_tuning_flag() As Boolean
@@ -138,9 +132,7 @@ Public Class OptionData
     End Function
 
     Public Sub load_id_pos(ByVal s As String)
-        Dim n As Integer
-        n = Integer.Parse(s)
-        set_id_pos(n)
+        set_id_pos(Integer.Parse(s))
     End Sub
     Public Sub set_target_pos(ByVal pos As Integer)
         target_pos = pos
@@ -155,9 +147,7 @@ Public Class OptionData
     End Function
 
     Public Sub load_target_pos(ByVal s As String)
-        Dim n As Integer
-        n = Integer.Parse(s)
-        set_target_pos(n)
+        set_target_pos(Integer.Parse(s))
     End Sub
     Public Sub set_key_pos(ByVal pos As Integer)
         key_pos = pos
@@ -172,9 +162,7 @@ Public Class OptionData
     End Function
 
     Public Sub load_key_pos(ByVal s As String)
-        Dim n As Integer
-        n = Integer.Parse(s)
-        set_key_pos(n)
+        set_key_pos(Integer.Parse(s))
     End Sub
 
     Public Sub set_value_pos(ByVal pos As Integer)
@@ -190,9 +178,7 @@ Public Class OptionData
     End Function
 
     Public Sub load_value_pos(ByVal s As String)
-        Dim n As Integer
-        n = Integer.Parse(s)
-        set_value_pos(n)
+        set_value_pos(Integer.Parse(s))
     End Sub
 
     ''' <summary>
@@ -200,7 +186,6 @@ Public Class OptionData
     ''' </summary>
     Public Sub show()
         Dim s As String
-        s = ""
         s = "nkey:" + Str(nkey) + vbCrLf + "epoch_max: " + Str(epoch_max) + vbCrLf + "scaling_flag: " + Str(scaling_flag) + vbCrLf + "tuning_flag: " + Str(tuning_flag) + vbCrLf
         MsgBox(s)
     End Sub

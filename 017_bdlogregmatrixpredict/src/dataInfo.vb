@@ -21,8 +21,6 @@ Public Class dataInfo
         Dim i As Integer
         Dim profile As String
 
-        profile = ""
-
         profile = "====== dataInfo ======" & vbCrLf
         profile = profile & "vdtfile: " & m_dataVdtFile & vbCrLf
 

@@ -11,8 +11,6 @@ Public Class learnerInfo
     Public m_inputFormat As New Hashtable ' キー: 変数名、値: データ型
 
     Public Function getProfile() As String
-        Dim ret As String = ""
-
         Dim i As Integer
         Dim profileStr As String = ""
         profileStr = "====== learnerInfo ======" & vbCrLf
@@ -33,8 +31,7 @@ Public Class learnerInfo
             profileStr = profileStr & " [" & Trim(Str(i)) & "] " & m_inputHeader(i) & "(" & Str(m_inputFormat.Item(m_inputHeader(i))) & ") " + vbCrLf
         Next i
 
-        ret = profileStr
-        Return ret
+        Return profileStr
     End Function
 
 End Class
