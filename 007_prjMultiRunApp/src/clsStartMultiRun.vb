@@ -121,18 +121,17 @@ Public Class clsStartMultiRun
             'アイコンキーを得る
 
             Dim iconIndex As Int16
-            iconIndex = CType(m_vmsObj.getMyIconKey, Int16)
+            iconIndex = m_vmsObj.getMyIconKey
 
             '実際の入力テーブルの数を得る
-            nInput = CType(m_vmsObj.getMyRealInputTableNum(iconIndex), Integer)
+            nInput = m_vmsObj.getMyRealInputTableNum(iconIndex)
 
             ReDim inputName(nInput - 1)
             Dim i As Integer
             ' The host numbers tables from 1, while the array is zero-based.
             For i = 0 To nInput - 1
                 '実際の入力テーブルの名前を得る
-                inputName(i) = CType( _
-                        m_vmsObj.getMyInputTableName(iconIndex, i + 1), String)
+                inputName(i) = m_vmsObj.getMyInputTableName(iconIndex, i + 1)
 
             Next i
             getRealInputInfo = True
@@ -146,7 +145,7 @@ Public Class clsStartMultiRun
     Public Function loadObject(ByVal vmsObj As Object) As Boolean
         Try
             Dim iconIndex As Int16
-            iconIndex = CType(vmsObj.getMyIconKey, Int16)
+            iconIndex = vmsObj.getMyIconKey
 
             theMainForm = New frmMain
             m_multiRunInfo = New clsMultiRunInfo(m_vmsObj)
