@@ -7,22 +7,22 @@ Module modCommon
     Public m_inputChangeable As Boolean
     Public m_outputChangeable As Boolean
     Sub main()
-        Dim effectEvent As frmRFM
-        effectEvent = New frmRFM
-        effectEvent.TopMost = True
-        effectEvent.ShowDialog()
+        Dim theForm As frmRFM
+        theForm = New frmRFM
+        theForm.TopMost = True
+        theForm.ShowDialog()
     End Sub
 
     Function asInteger(ByVal a As String, ByRef ans As Integer) As Boolean
-        Dim f() As String
+        Dim parts() As String
 
         Try
             ' CLng rounds text like "2.5" instead of failing, so the split on "." rejects any
             ' decimal point; values outside Integer range throw and return False.
             ans = CLng(a)
-            f = Split(a, ".")
+            parts = Split(a, ".")
             ' ans is already set here, so a False result can still leave it changed.
-            If UBound(f) >= 1 Then asInteger = False : Exit Function
+            If UBound(parts) >= 1 Then asInteger = False : Exit Function
         Catch e As Exception
             asInteger = False
             Exit Function
