@@ -31,7 +31,7 @@ Class InputBox : Inherits Panel
 
     Public Sub New()
         MyBase.New()
-        Me.BorderStyle = 0
+        Me.BorderStyle = BorderStyle.None
     End Sub
 
 

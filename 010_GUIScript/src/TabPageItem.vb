@@ -14,8 +14,7 @@ Class TabPageItem : Inherits Panel
 
     Public Sub New()
         MyBase.New()
-        ' BorderStyle 0 is BorderStyle.None, so the panel draws no border.
-        Me.BorderStyle = 0
+        Me.BorderStyle = BorderStyle.None
     End Sub
 
     Overridable Function getParameter() As String
